@@ -349,8 +349,6 @@ Public Class FrmMain
             ' Asynchronous reading is what makes the handlers above stream output into txtLog.
             procx.BeginOutputReadLine()
             procx.BeginErrorReadLine()
-            procx.Close()
-            procx.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -665,14 +663,10 @@ Public Class FrmMain
                         proc.StartInfo.Arguments = [String].Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", fl, """")
                         proc.Start()
                         proc.BeginOutputReadLine()
-                        proc.Close()
-                        proc.Dispose()
                     Else
                         proc.StartInfo.Arguments = [String].Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", fl, """")
                         proc.Start()
                         proc.BeginOutputReadLine()
-                        proc.Close()
-                        proc.Dispose()
                     End If
                 Else
                     If chkDummy.Checked = False Then
@@ -680,14 +674,10 @@ Public Class FrmMain
                             proc.StartInfo.Arguments = [String].Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", fl, """")
                             proc.Start()
                             proc.BeginOutputReadLine()
-                            proc.Close()
-                            proc.Dispose()
                         Else
                             proc.StartInfo.Arguments = [String].Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", fl, """")
                             proc.Start()
                             proc.BeginOutputReadLine()
-                            proc.Close()
-                            proc.Dispose()
                         End If
                     End If
                 End If
