@@ -55,10 +55,11 @@ Module Ui
                 Dim owner As Object = kind.GetField("owner", Hidden).GetValue(dialog)
                 If TypeOf owner Is FolderBrowserDialog Then
                     CType(owner, FolderBrowserDialog).SelectedPath = Paths.Dequeue()
+                    dialog.DialogResult = DialogResult.OK
                 Else
-                    CType(owner, FileDialog).FileName = Paths.Dequeue()
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(owner), ComboBox).Text = Paths.Dequeue()
+                    CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(owner), Button).PerformClick()
                 End If
-                dialog.DialogResult = DialogResult.OK
             End If
         Next
     End Sub
@@ -71,12 +72,12 @@ Module Ui
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         File.WriteAllBytes(Path.Combine(dir, "IMAGE.DAT"), Enumerable.Range(0, 23520).Select(Function(i) CByte(i Mod 251)).ToArray())
         File.WriteAllText(Path.Combine(dir, "DDPID"), "DDP 2.00" & "0123456789012".PadRight(120))
-        File.WriteAllText(Path.Combine(dir, "PQDESCR"), String.Concat({"0000000000", "0100000000", "0101000200", "0200000204", "0201000206", "AA01000210"}.Select(Function(p) ("VVVS" & p).PadRight(64))))
+        File.WriteAllText(Path.Combine(dir, "PQDESCR"), String.Concat({"000000000000", "010000000000", "010100000200", "020000000204", "020100000206", "AA0100000210"}.Select(Function(p) ("VVVS" & p).PadRight(64))))
         File.WriteAllText(Path.Combine(dir, "CDTEXT.BIN"), New String("T"c, 72))
         File.WriteAllText(Path.Combine(dir, "DDPMS"), MapPacket("D0", 23520, 150, "", "01", "USXYZ2600001", "IMAGE.DAT") &
             MapPacket("S0", 384, 0, "PQ DESCR", "", "", "PQDESCR") & MapPacket("S0", 72, 0, "CDTEXT", "", "", "CDTEXT.BIN"))
-        File.WriteAllText(Path.Combine(dir, "IMAGE.md5"), "f067bd31565ab2597b5d7d6b48141814  IMAGE.DAT" & vbLf & "a0f4939bb2dab580ee2a558368dc4fa8  PQDESCR" & vbLf)
-        File.WriteAllText(Path.Combine(dir, "IMAGE.sfv"), "; CRC32" & vbLf & "IMAGE.DAT A18BE3EE" & vbLf & "PQDESCR D79D1356" & vbLf)
+        File.WriteAllText(Path.Combine(dir, "IMAGE.md5"), "f067bd31565ab2597b5d7d6b48141814  IMAGE.DAT" & vbLf & "afbcdd6f85861f3bd57195ea309ec0e1  PQDESCR" & vbLf)
+        File.WriteAllText(Path.Combine(dir, "IMAGE.sfv"), "; CRC32" & vbLf & "IMAGE.DAT A18BE3EE" & vbLf & "PQDESCR 150ADDFB" & vbLf)
         Return dir
     End Function
 
