@@ -379,7 +379,7 @@ Public Class FrmMain
     Private Sub TmrScanMemoryTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrScanMemory.Tick
         ' Exactly one cdrecord process means the burn is still going, so keep waiting. Any other
         ' count, 0 or several, runs the cleanup. This is also the Exited handler of the cdrecord
-        ' process, so it can run on a thread-pool thread.
+        ' process, raised on the UI thread through its SynchronizingObject.
         Select Case ProcessesRunning("cdrecord")
             Case 1
                 tmrScanMemory.Start()
@@ -500,6 +500,7 @@ Public Class FrmMain
         mydir = Path.GetDirectoryName(_ddpname)
         ChDir(mydir) 'change directory to where burning files from
         proc.EnableRaisingEvents = True ' Enable the Exited event.
+        proc.SynchronizingObject = Me ' Raise Exited on the UI thread: TmrScanMemoryTick shows a message box.
         Dim dir As String = Application.StartupPath & "\tools\"
 
         proc.StartInfo.FileName = dir & "cdrecord.exe"

@@ -8,7 +8,8 @@ Public Class CdrecordTests
         Return Path.Combine(dir, "disc.cue")
     End Function
 
-    Private Sub Write(ByVal form As FrmMain, ByVal simulate As Boolean, ByVal graceTime As Integer)
+    Private Sub Write(ByVal form As FrmMain, ByVal simulate As Boolean, ByVal graceTime As Integer, Optional ByVal writer As Integer = 0)
+        form.ComboBox2.SelectedIndex = writer
         form.chkDummy.Checked = simulate
         form.chkEject.Checked = False
         form.GraceTime.Value = graceTime
@@ -39,11 +40,10 @@ Public Class CdrecordTests
         Assert.Equal({"Please select a cue file first."}, Messages)
 
         Messages.Clear()
-        form.ComboBox2.SelectedIndex = 1
-        Write(form, False, 1)
+        Write(form, False, 1, writer:=1)
         Assert.Equal({"Please Insert A Blank Disc."}, Messages)
-        WaitFor(Function() Disc(1) = "none")
-        Assert.Equal("empty", Disc(0))
+        WaitFor(Function() Process.GetProcessesByName("cdrecord").Length = 0)
+        Assert.Equal({"empty", "none"}, {Disc(0), Disc(1)})
         form.Close()
     End Sub
 

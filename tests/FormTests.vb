@@ -8,7 +8,8 @@ Public Class FormTests
         Dim form As FrmMain = Start()
         Assert.NotNull(form.Icon)
         Assert.Equal({"STANDIN ' 'CD Writer One ' '1.00' Removable CD-ROM", "STANDIN ' 'CD Writer Two ' '1.00' Removable CD-ROM"}, form.ComboBox2.Items.Cast(Of String)())
-        Assert.StartsWith("0,0,0", CStr(form.ComboBox1.SelectedItem))
+        form.ComboBox2.SelectedIndex = 1
+        Assert.StartsWith("1,0,0", CStr(form.ComboBox1.SelectedItem))
         Assert.Empty(Messages)
         form.Close()
     End Sub
@@ -17,6 +18,7 @@ Public Class FormTests
     Public Sub SettingsComeBackAtNextStartUnlessNotSaved()
         Drives("empty")
         Dim form As FrmMain = Start()
+        form.CheckBox1.Checked = True
         form.chkDummy.Checked = False
         form.chkEject.Checked = False
         form.CheckBox2.Checked = True
@@ -26,7 +28,7 @@ Public Class FormTests
         form.OpenInDefaultBrowserToolStripMenuItem.Checked = False
         form.Close()
 
-        form = Start(keepSettings:=True)
+        form = Start()
         Assert.Equal({False, False, True, True, False}, {form.chkDummy.Checked, form.chkEject.Checked, form.CheckBox2.Checked, form.CheckBox1.Checked, form.OpenInDefaultBrowserToolStripMenuItem.Checked})
         Assert.Equal("16", form.cmbDriveSpeed.Text)
         Assert.Equal(9D, form.GraceTime.Value)
@@ -34,7 +36,7 @@ Public Class FormTests
         form.CheckBox1.Checked = False
         form.Close()
 
-        form = Start(keepSettings:=True)
+        form = Start()
         Assert.Equal({True, True, False, True}, {form.chkDummy.Checked, form.chkEject.Checked, form.CheckBox1.Checked, form.OpenInDefaultBrowserToolStripMenuItem.Checked})
         Assert.Equal("8", form.cmbDriveSpeed.Text)
         Assert.Equal(5D, form.GraceTime.Value)

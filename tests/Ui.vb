@@ -15,9 +15,9 @@ Module Ui
     Private WithEvents Answerer As New System.Windows.Forms.Timer With {.Interval = 50}
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    ''' <summary>Shows a new window; settings are the defaults unless kept from the last one.</summary>
-    Public Function Start(Optional keepSettings As Boolean = False) As FrmMain
-        If keepSettings Then WindowsApplication1.My.MySettings.Default.Reload() Else WindowsApplication1.My.MySettings.Default.Reset()
+    ''' <summary>Shows a new window, its settings read from where the last one saved them.</summary>
+    Public Function Start() As FrmMain
+        WindowsApplication1.My.MySettings.Default.Reload()
         Messages.Clear()
         Paths.Clear()
         Answerer.Stop()
