@@ -100,8 +100,9 @@ Module Cdrecord
         Next
         Console.WriteLine("Total size: " & total * 2352 \ 1048576 & " MB, " & total & " sectors")
         Console.WriteLine("Starting to write CD at speed " & OptionValue(args, "speed=") & " in " & If(dummy, "dummy ", "") & "SAO mode for single session.")
-        Console.WriteLine("Last chance to quit, starting " & If(dummy, "dummy", "real") & " write in " & OptionValue(args, "gracetime=") & " seconds.")
-        For second As Integer = CInt(OptionValue(args, "gracetime=")) To 1 Step -1
+        Dim grace As String = OptionValue(args, "gracetime=")
+        Console.WriteLine("Last chance to quit, starting " & If(dummy, "dummy", "real") & " write in " & grace & " seconds.")
+        For second As Integer = CInt(grace) To 1 Step -1
             Console.WriteLine("   " & second & " Seconds")
             Threading.Thread.Sleep(1000)
         Next

@@ -28,8 +28,10 @@ Module Ddpinfo
                 .Start = Number(Field(map, p + 22, 8)), .SubCode = Field(map, p + 30, 8), .Track = CInt(Number(Field(map, p + 55, 2))),
                 .Isrc = Field(map, p + 59, 12), .Name = Field(map, p + 74, CInt(Number(Field(map, p + 71, 3))))})
         Next
+        ' A stream without a length in the map is its whole file.
         For Each s As Stream In streams
             If Not File.Exists(Path.Combine(dir, s.Name)) Then Return Missing(s.Name)
+            If s.Length = 0 Then s.Length = New FileInfo(Path.Combine(dir, s.Name)).Length
         Next
         Dim images As List(Of Stream) = streams.Where(Function(s) s.Type = "D0").ToList()
         Dim pq As Stream = streams.FirstOrDefault(Function(s) s.SubCode = "PQ DESCR")
@@ -100,7 +102,7 @@ Module Ddpinfo
     ''' <summary>The audio image, after a RIFF/WAVE header (44.1 kHz, 16 bit, stereo) when asked.</summary>
     Private Sub WriteWav(ByVal dir As String, ByVal wav As String, ByVal images As List(Of Stream), ByVal withHeader As Boolean)
         Using output As New FileStream(wav, FileMode.Create), writer As New BinaryWriter(output)
-            Dim size As Long = images.Sum(Function(s) If(s.Length > 0, s.Length, New FileInfo(Path.Combine(dir, s.Name)).Length))
+            Dim size As Long = images.Sum(Function(s) s.Length)
             If withHeader Then
                 writer.Write(Ascii.GetBytes("RIFF")) : writer.Write(CInt(size + 36)) : writer.Write(Ascii.GetBytes("WAVEfmt "))
                 writer.Write(16) : writer.Write(CShort(1)) : writer.Write(CShort(2)) : writer.Write(44100) : writer.Write(176400)
@@ -108,7 +110,7 @@ Module Ddpinfo
             End If
             For Each s As Stream In images
                 Using input As FileStream = File.OpenRead(Path.Combine(dir, s.Name))
-                    Dim left As Long = If(s.Length > 0, s.Length, input.Length)
+                    Dim left As Long = s.Length
                     Dim buffer(65535) As Byte
                     Do While left > 0
                         Dim read As Integer = input.Read(buffer, 0, CInt(Math.Min(buffer.Length, left)))
