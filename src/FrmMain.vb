@@ -343,8 +343,9 @@ Public Class FrmMain
             ' in the timer, and CurDir in BtnOpen.
             ChDir(z)
             ' Example: folder C:\M\Album holding IMAGE.DAT gives "C:\M\Album" --with-header
-            ' -w"IMAGE.wav".
-            procx.StartInfo.Arguments = ("""" & z & """" & " --with-header -w""" & _ddpname & ".wav""")
+            ' -w"IMAGE.wav". A drive root such as D:\ has its backslash doubled, so that it does not
+            ' escape the closing quote.
+            procx.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
             procx.Start()
             ' Asynchronous reading is what makes the handlers above stream output into txtLog.
             procx.BeginOutputReadLine()
@@ -452,7 +453,7 @@ Public Class FrmMain
                 AddHandler procx.OutputDataReceived, AddressOf Me.UpdatedText
                 AddHandler procx.ErrorDataReceived, AddressOf Me.UpdatedText
                 ChDir(z)
-                procx.StartInfo.Arguments = ("""" & z & """" & " --with-header -w""" & _ddpname & ".wav""")
+                procx.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
 
                 procx.Start()
                 procx.BeginOutputReadLine()
@@ -583,7 +584,7 @@ Public Class FrmMain
             AddHandler procx.OutputDataReceived, AddressOf Me.UpdatedText
             AddHandler procx.ErrorDataReceived, AddressOf Me.UpdatedText
             ChDir(z)
-            procx.StartInfo.Arguments = ("""" & z & """" & " --with-header -y")
+            procx.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --with-header -y")
             procx.Start()
             procx.BeginOutputReadLine()
             procx.BeginErrorReadLine()
@@ -730,7 +731,7 @@ cueError:
             proc.StartInfo.CreateNoWindow = True
 
             ChDir(z)
-            proc.StartInfo.Arguments = ("""" & z & """" & " --html")
+            proc.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --html")
             proc.Start()
             ' The whole HTML page is read before the save dialog appears, so the UI waits until
             ' ddpinfo closes its output.

@@ -41,6 +41,13 @@ Public Class DdpinfoTests
         Assert.Equal({"CDTEXTFILE ""IMAGE.cdt""", "FILE ""IMAGE.wav"" WAVE", "  TRACK 01 AUDIO", "    INDEX 01 00:00:00",
                       "  TRACK 02 AUDIO", "    INDEX 00 00:00:04", "    INDEX 01 00:00:06"}, File.ReadAllLines(Path.Combine(dir, "IMAGE.cue")))
         Assert.Equal(File.ReadAllBytes(Path.Combine(dir, "CDTEXT.BIN")), File.ReadAllBytes(Path.Combine(dir, "IMAGE.cdt")))
+
+        File.Delete(Path.Combine(dir, "IMAGE.cdt"))
+        form.txtLog.ResetText()
+        Paths.Enqueue(dir & "\")
+        form.btnConvert.PerformClick()
+        WaitFor(Function() form.txtLog.Text.Contains("Wrote IMAGE.cdt"))
+        Assert.True(File.Exists(Path.Combine(dir, "IMAGE.cdt")))
         form.Close()
     End Sub
 
