@@ -90,7 +90,7 @@ Public Class FrmMain
         InitializeComponent()
 
         'Autorun
-        Dim message = Convert.ToString("QueryCancelAutoPlay")
+        Dim message = "QueryCancelAutoPlay"
         ' RegisterWindowMessage returns the same id for the same string in every process, which
         ' lets WndProc recognise the shell's message.
         _messageId = FrmMain.RegisterWindowMessage(message)
@@ -271,7 +271,7 @@ Public Class FrmMain
         proc.StartInfo.UseShellExecute = False
         proc.StartInfo.RedirectStandardOutput = True
         proc.StartInfo.CreateNoWindow = True
-        proc.StartInfo.Arguments = ([String].Concat(dev, " -media-info"))
+        proc.StartInfo.Arguments = String.Concat(dev, " -media-info")
         proc.Start()
         stdOut = proc.StandardOutput.ReadToEnd()
 
@@ -286,7 +286,7 @@ Public Class FrmMain
                 proc.Dispose()
             End If
         Else
-            proc.StartInfo.Arguments = ([String].Concat(dev, " -eject"))
+            proc.StartInfo.Arguments = String.Concat(dev, " -eject")
             proc.Start()
             CheckCd = False 'insert blank disc
             proc.Close()
@@ -515,22 +515,22 @@ Public Class FrmMain
                 ' Example with grace 5 and speed 8: " -v -dummy gracetime=5 dev=... speed=8 -sao
                 ' -eject -text cuefile="IMAGE".cue". The four branches differ only by -dummy and
                 ' -eject.
-                proc.StartInfo.Arguments = [String].Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", _ddpname, """.cue")
+                proc.StartInfo.Arguments = String.Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", _ddpname, """.cue")
                 proc.Start()
                 proc.BeginOutputReadLine()
             Else
-                proc.StartInfo.Arguments = [String].Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", _ddpname, """.cue")
+                proc.StartInfo.Arguments = String.Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", _ddpname, """.cue")
                 proc.Start()
                 proc.BeginOutputReadLine()
             End If
         Else
             If chkDummy.Checked = False Then
                 If chkEject.Checked = True Then
-                    proc.StartInfo.Arguments = [String].Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", _ddpname, """.cue")
+                    proc.StartInfo.Arguments = String.Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", _ddpname, """.cue")
                     proc.Start()
                     proc.BeginOutputReadLine()
                 Else
-                    proc.StartInfo.Arguments = [String].Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", _ddpname, """.cue")
+                    proc.StartInfo.Arguments = String.Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", _ddpname, """.cue")
                     proc.Start()
                     proc.BeginOutputReadLine()
                 End If
@@ -662,22 +662,22 @@ Public Class FrmMain
                 AddHandler proc.OutputDataReceived, AddressOf Me.UpdatedText
                 If chkDummy.Checked = True Then
                     If chkEject.Checked = True Then
-                        proc.StartInfo.Arguments = [String].Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", fl, """")
+                        proc.StartInfo.Arguments = String.Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", fl, """")
                         proc.Start()
                         proc.BeginOutputReadLine()
                     Else
-                        proc.StartInfo.Arguments = [String].Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", fl, """")
+                        proc.StartInfo.Arguments = String.Concat(" -v -dummy gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", fl, """")
                         proc.Start()
                         proc.BeginOutputReadLine()
                     End If
                 Else
                     If chkDummy.Checked = False Then
                         If chkEject.Checked = True Then
-                            proc.StartInfo.Arguments = [String].Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", fl, """")
+                            proc.StartInfo.Arguments = String.Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -eject -text cuefile=""", fl, """")
                             proc.Start()
                             proc.BeginOutputReadLine()
                         Else
-                            proc.StartInfo.Arguments = [String].Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", fl, """")
+                            proc.StartInfo.Arguments = String.Concat(" -v gracetime=", delay, " ", dev, " speed=", drvSpeed, " -sao -text cuefile=""", fl, """")
                             proc.Start()
                             proc.BeginOutputReadLine()
                         End If
