@@ -142,11 +142,10 @@ Public Class FrmMain
             Dim comboText As String = get_CDInfo.StandardOutput.ReadToEnd()
 
             'Split string into lines
-            Dim stringValue As String = comboText
             ' CChar keeps only the first character of Environment.NewLine, the carriage return.
             ' Each piece after the first therefore still starts with a line feed, which the Trim
             ' below removes.
-            Dim arrStringAsList As New List(Of String)(stringValue.Split(CChar(Environment.NewLine)))
+            Dim arrStringAsList As New List(Of String)(comboText.Split(CChar(Environment.NewLine)))
 
             'Just for comboText
             Dim foundCdromLines_Dev As New StringBuilder()
@@ -305,8 +304,8 @@ Public Class FrmMain
             FolderBrowserDialog1.SelectedPath = ""
             ' The ShowDialog result is discarded; only SelectedPath is used. On Cancel it stays
             ' "", DirectoryInfo("") throws, and the empty Catch ends the handler silently.
-            Dim z As String = FolderBrowserDialog1.ShowDialog
-            z = FolderBrowserDialog1.SelectedPath
+            FolderBrowserDialog1.ShowDialog()
+            Dim z As String = FolderBrowserDialog1.SelectedPath
 
             'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
             'and for when the second+ time the code reaches this ddpinfo.exe process, after the first 
@@ -316,7 +315,6 @@ Public Class FrmMain
             ' With several .DAT files, the last one enumerated supplies the name, without its
             ' extension.
             For Each fi As FileInfo In files.GetFiles("*.DAT")
-                _ddpname = fi.Name
                 _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
 
             Next
@@ -396,7 +394,6 @@ Public Class FrmMain
                 Dim files As New DirectoryInfo(_mydir2)
                 For Each fi As FileInfo In files.GetFiles("*.cue")
 
-                    _ddpname = fi.Name
                     _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
                 Next
                 'cdrecord is not running anymore. We can now delete wave/cue files
@@ -417,8 +414,8 @@ Public Class FrmMain
                 Dim procx As Process = New Process()
                 'Opens folder browser dialog from which user selects their DDP folder
                 FolderBrowserDialog1.SelectedPath = ""
-                Dim z As String = FolderBrowserDialog1.ShowDialog
-                z = FolderBrowserDialog1.SelectedPath
+                FolderBrowserDialog1.ShowDialog()
+                Dim z As String = FolderBrowserDialog1.SelectedPath
 
 
                 'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
@@ -427,7 +424,6 @@ Public Class FrmMain
                 _ddpname = Nothing
                 Dim files As New DirectoryInfo(z)
                 For Each fi As FileInfo In files.GetFiles("*.DAT")
-                    _ddpname = fi.Name
                     _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
 
                 Next
@@ -552,8 +548,8 @@ Public Class FrmMain
 
             'Opens folder browser dialog from which user selects their DDP folder
             FolderBrowserDialog1.SelectedPath = ""
-            Dim z As String = FolderBrowserDialog1.ShowDialog
-            z = FolderBrowserDialog1.SelectedPath
+            FolderBrowserDialog1.ShowDialog()
+            Dim z As String = FolderBrowserDialog1.SelectedPath
 
 
             'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
@@ -562,7 +558,6 @@ Public Class FrmMain
             _ddpname = Nothing
             Dim files As New DirectoryInfo(z)
             For Each fi As FileInfo In files.GetFiles("*.DAT")
-                _ddpname = fi.Name
                 _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
             Next
 
@@ -611,12 +606,12 @@ Public Class FrmMain
         ' there.
         If _ddpclicked = 1 Then
             FileFolderDialog.InitialDirectory = CurDir()
-            myfile = FileFolderDialog.ShowDialog
-            myfile = (FileFolderDialog.FileName)
+            FileFolderDialog.ShowDialog()
+            myfile = FileFolderDialog.FileName
 
         Else
-            myfile = FileFolderDialog.ShowDialog
-            myfile = (FileFolderDialog.FileName)
+            FileFolderDialog.ShowDialog()
+            myfile = FileFolderDialog.FileName
         End If
 
         lblFile.Text = myfile
@@ -704,8 +699,8 @@ cueError:
 
             'Opens folder browser dialog from which user selects their DDP folder
             FolderBrowserDialog1.SelectedPath = CStr(_ddpclicked)
-            Dim z As String = FolderBrowserDialog1.ShowDialog
-            z = FolderBrowserDialog1.SelectedPath
+            FolderBrowserDialog1.ShowDialog()
+            Dim z As String = FolderBrowserDialog1.SelectedPath
 
             'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
             'and for when the second+ time the code reaches this ddpinfo.exe process, after the first 
@@ -713,7 +708,6 @@ cueError:
             _ddpname = Nothing
             Dim files As New DirectoryInfo(z)
             For Each fi As FileInfo In files.GetFiles("*.DAT")
-                _ddpname = fi.Name
                 _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
             Next
 
