@@ -26,7 +26,7 @@ Public Class FrmMain
     ''' <summary>
     ''' Last chosen DDP folder; the timer searches it for the .cue name.
     ''' </summary>
-    Private _mydir2 As String
+    Private _ddpFolder As String
     ''' <summary>
     ''' Base name, without extension, of the last .DAT or .cue found; Nothing when none was found.
     ''' </summary>
@@ -305,13 +305,13 @@ Public Class FrmMain
             ' The ShowDialog result is discarded; only SelectedPath is used. On Cancel it stays
             ' "", DirectoryInfo("") throws, and the empty Catch ends the handler silently.
             FolderBrowserDialog1.ShowDialog()
-            Dim z As String = FolderBrowserDialog1.SelectedPath
+            Dim ddpFolder As String = FolderBrowserDialog1.SelectedPath
 
             'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
             'and for when the second+ time the code reaches this ddpinfo.exe process, after the first 
             'btnOpen button click.
             _ddpname = Nothing
-            Dim files As New DirectoryInfo(z)
+            Dim files As New DirectoryInfo(ddpFolder)
             ' With several .DAT files, the last one enumerated supplies the name, without its
             ' extension.
             For Each fi As FileInfo In files.GetFiles("*.DAT")
@@ -328,7 +328,7 @@ Public Class FrmMain
             End If
 
             _ddpclicked = 1
-            _mydir2 = z
+            _ddpFolder = ddpFolder
             procx.StartInfo.FileName = Application.StartupPath & "\tools\ddpinfo.exe"
             procx.StartInfo.UseShellExecute = False
             procx.StartInfo.RedirectStandardOutput = True
@@ -339,11 +339,11 @@ Public Class FrmMain
             ' The tool runs with the chosen folder as current directory, so a relative -w name
             ' resolves there. Later relative paths rely on this too: ChDir in ProcessExited, Kill
             ' in the timer, and CurDir in BtnOpen.
-            ChDir(z)
+            ChDir(ddpFolder)
             ' Example: folder C:\M\Album holding IMAGE.DAT gives "C:\M\Album" --with-header
             ' -w"IMAGE.wav". A drive root such as D:\ has its backslash doubled, so that it does not
             ' escape the closing quote.
-            procx.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
+            procx.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
             procx.Start()
             ' Asynchronous reading is what makes the handlers above stream output into txtLog.
             procx.BeginOutputReadLine()
@@ -391,7 +391,7 @@ Public Class FrmMain
                 ' still tried.
                 On Error Resume Next
                 'throws an error if no files in the folder
-                Dim files As New DirectoryInfo(_mydir2)
+                Dim files As New DirectoryInfo(_ddpFolder)
                 For Each fi As FileInfo In files.GetFiles("*.cue")
 
                     _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
@@ -415,14 +415,14 @@ Public Class FrmMain
                 'Opens folder browser dialog from which user selects their DDP folder
                 FolderBrowserDialog1.SelectedPath = ""
                 FolderBrowserDialog1.ShowDialog()
-                Dim z As String = FolderBrowserDialog1.SelectedPath
+                Dim ddpFolder As String = FolderBrowserDialog1.SelectedPath
 
 
                 'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
                 'and for when the second+ time the code reaches this ddpinfo.exe process, after the first 
                 'btnOpen button click.
                 _ddpname = Nothing
-                Dim files As New DirectoryInfo(z)
+                Dim files As New DirectoryInfo(ddpFolder)
                 For Each fi As FileInfo In files.GetFiles("*.DAT")
                     _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
 
@@ -436,7 +436,7 @@ Public Class FrmMain
                 End If
 
                 _ddpclicked = 1
-                _mydir2 = z
+                _ddpFolder = ddpFolder
                 ' EnableRaisingEvents must be set for Exited to fire. The burn is started from
                 ' ProcessExited once ddpinfo has finished.
                 procx.EnableRaisingEvents = True
@@ -448,8 +448,8 @@ Public Class FrmMain
                 procx.StartInfo.CreateNoWindow = True
                 AddHandler procx.OutputDataReceived, AddressOf Me.UpdatedText
                 AddHandler procx.ErrorDataReceived, AddressOf Me.UpdatedText
-                ChDir(z)
-                procx.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
+                ChDir(ddpFolder)
+                procx.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
 
                 procx.Start()
                 procx.BeginOutputReadLine()
@@ -541,7 +541,7 @@ Public Class FrmMain
     End Sub
 
     'Verify Button
-    Private Sub BtnVerifyClick1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVerify.Click
+    Private Sub BtnVerifyClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVerify.Click
         Try
 
             Dim procx As Process = New Process()
@@ -549,14 +549,14 @@ Public Class FrmMain
             'Opens folder browser dialog from which user selects their DDP folder
             FolderBrowserDialog1.SelectedPath = ""
             FolderBrowserDialog1.ShowDialog()
-            Dim z As String = FolderBrowserDialog1.SelectedPath
+            Dim ddpFolder As String = FolderBrowserDialog1.SelectedPath
 
 
             'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
             'and for when the second+ time the code reaches this ddpinfo.exe process, after the first 
             'btnOpen button click.
             _ddpname = Nothing
-            Dim files As New DirectoryInfo(z)
+            Dim files As New DirectoryInfo(ddpFolder)
             For Each fi As FileInfo In files.GetFiles("*.DAT")
                 _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
             Next
@@ -569,7 +569,7 @@ Public Class FrmMain
             End If
 
             _ddpclicked = 1
-            _mydir2 = z
+            _ddpFolder = ddpFolder
             procx.EnableRaisingEvents = True
             procx.StartInfo.FileName = Application.StartupPath & "\tools\ddpinfo.exe"
             procx.StartInfo.UseShellExecute = False
@@ -578,8 +578,8 @@ Public Class FrmMain
             procx.StartInfo.CreateNoWindow = True
             AddHandler procx.OutputDataReceived, AddressOf Me.UpdatedText
             AddHandler procx.ErrorDataReceived, AddressOf Me.UpdatedText
-            ChDir(z)
-            procx.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --with-header -y")
+            ChDir(ddpFolder)
+            procx.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -y")
             procx.Start()
             procx.BeginOutputReadLine()
             procx.BeginErrorReadLine()
@@ -700,13 +700,13 @@ cueError:
             'Opens folder browser dialog from which user selects their DDP folder
             FolderBrowserDialog1.SelectedPath = CStr(_ddpclicked)
             FolderBrowserDialog1.ShowDialog()
-            Dim z As String = FolderBrowserDialog1.SelectedPath
+            Dim ddpFolder As String = FolderBrowserDialog1.SelectedPath
 
             'Resets _ddpname variable early, if it already has a value (i.e. from an earlier open/close)
             'and for when the second+ time the code reaches this ddpinfo.exe process, after the first 
             'btnOpen button click.
             _ddpname = Nothing
-            Dim files As New DirectoryInfo(z)
+            Dim files As New DirectoryInfo(ddpFolder)
             For Each fi As FileInfo In files.GetFiles("*.DAT")
                 _ddpname = Path.GetFileNameWithoutExtension(fi.Name)
             Next
@@ -724,8 +724,8 @@ cueError:
             proc.StartInfo.RedirectStandardError = True
             proc.StartInfo.CreateNoWindow = True
 
-            ChDir(z)
-            proc.StartInfo.Arguments = ("""" & z & If(z.EndsWith("\"), "\", "") & """" & " --html")
+            ChDir(ddpFolder)
+            proc.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --html")
             proc.Start()
             ' The whole HTML page is read before the save dialog appears, so the UI waits until
             ' ddpinfo closes its output.
@@ -735,8 +735,8 @@ cueError:
             'MessageBox prompting user to select general location
             'file name
             ' For html createion so user can view pqsheet on web
-            Dim blah As New System.Windows.Forms.SaveFileDialog
-            With blah
+            Dim saveDialog As New System.Windows.Forms.SaveFileDialog
+            With saveDialog
                 .DefaultExt = "html"
                 .FileName = "PQ Sheet"
                 .Filter = "HTML files (*.html)|*.html|All files (*.*)|*.*"
@@ -748,14 +748,14 @@ cueError:
 
             ' if the DialogResult is correct (OK clicked, no cancel)
             ' then go on
-            If blah.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+            If saveDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 ' Get the correct save location to save the log to
                 ' FolderBrowserDialogue selectedPath + SaveFileDialogue chosen file name
                 Dim chosenPath As String = FolderBrowserDialog1.SelectedPath
                 ' SaveFileDialog.FileName is a full path, and Path.Combine returns a rooted second
                 ' argument as is. The file therefore goes where the dialog pointed, not
                 ' necessarily into the DDP folder.
-                Dim myPath As String = IO.Path.Combine(chosenPath, blah.FileName)
+                Dim myPath As String = IO.Path.Combine(chosenPath, saveDialog.FileName)
 
                 MsgBox("The PQ Sheet was saved if the following directoy:" & vbCrLf & myPath)
                 ' False overwrites an existing file.
@@ -764,8 +764,8 @@ cueError:
                     Process.Start(myPath)
                 End If
             End If
-            blah.Dispose()
-            blah = Nothing
+            saveDialog.Dispose()
+            saveDialog = Nothing
         Catch ex As Exception
         End Try
     End Sub
