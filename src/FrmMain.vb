@@ -343,7 +343,7 @@ Public Class FrmMain
             ' Example: folder C:\M\Album holding IMAGE.DAT gives "C:\M\Album" --with-header
             ' -w"IMAGE.wav". A drive root such as D:\ has its backslash doubled, so that it does not
             ' escape the closing quote.
-            procx.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
+            procx.StartInfo.Arguments = """" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav"""
             procx.Start()
             ' Asynchronous reading is what makes the handlers above stream output into txtLog.
             procx.BeginOutputReadLine()
@@ -449,7 +449,7 @@ Public Class FrmMain
                 AddHandler procx.OutputDataReceived, AddressOf Me.UpdatedText
                 AddHandler procx.ErrorDataReceived, AddressOf Me.UpdatedText
                 ChDir(ddpFolder)
-                procx.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav""")
+                procx.StartInfo.Arguments = """" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -w""" & _ddpname & ".wav"""
 
                 procx.Start()
                 procx.BeginOutputReadLine()
@@ -579,7 +579,7 @@ Public Class FrmMain
             AddHandler procx.OutputDataReceived, AddressOf Me.UpdatedText
             AddHandler procx.ErrorDataReceived, AddressOf Me.UpdatedText
             ChDir(ddpFolder)
-            procx.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -y")
+            procx.StartInfo.Arguments = """" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --with-header -y"
             procx.Start()
             procx.BeginOutputReadLine()
             procx.BeginErrorReadLine()
@@ -725,7 +725,7 @@ cueError:
             proc.StartInfo.CreateNoWindow = True
 
             ChDir(ddpFolder)
-            proc.StartInfo.Arguments = ("""" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --html")
+            proc.StartInfo.Arguments = """" & ddpFolder & If(ddpFolder.EndsWith("\"), "\", "") & """" & " --html"
             proc.Start()
             ' The whole HTML page is read before the save dialog appears, so the UI waits until
             ' ddpinfo closes its output.
